@@ -87,9 +87,9 @@ Public Class cFORM
 
 
     Private Sub cFORM_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
-        ' KeyValue is the virtual-key code, which indexes the same 0..255 table that
-        ' ClrKeyScannCode clears.
-        KeyScannCode(e.KeyValue) = True
+        ' KeyCode is the virtual-key code without Shift, Ctrl or Alt, which indexes the same
+        ' 0..255 table that ClrKeyScannCode clears. (Mono's KeyValue keeps the modifiers.)
+        KeyScannCode(e.KeyCode) = True
     End Sub
 
     Private Sub cFORM_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
@@ -99,7 +99,7 @@ Public Class cFORM
     End Sub
 
     Private Sub cFORM_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
-        KeyScannCode(e.KeyValue) = False
+        KeyScannCode(e.KeyCode) = False
     End Sub
 #End Region
 

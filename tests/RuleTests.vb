@@ -33,6 +33,15 @@ Public Class RuleTests
         Assert.Equal("ab", GDI.MYFONT.TextEingabe(0, 0, 0, False, 5, "ab"))
     End Sub
 
+    <Fact> Sub KeysHeldWithShiftAreKeptUnderTheirOwnCode()
+        Raise("OnKeyDown", New KeyEventArgs(Keys.ShiftKey Or Keys.Shift))
+        Raise("OnKeyDown", New KeyEventArgs(Keys.A Or Keys.Shift))
+        Assert.True(GDI.GetKeyScannCode(Keys.ShiftKey))
+        Assert.True(GDI.GetKeyScannCode(Keys.A))
+        Raise("OnKeyUp", New KeyEventArgs(Keys.A Or Keys.Shift))
+        Assert.False(GDI.GetKeyScannCode(Keys.A))
+    End Sub
+
     <Fact> Sub MouseButtonCodesAndMoveWithoutButton()
         Raise("OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0))
         Assert.Equal(2, GDI.GetMausB)
