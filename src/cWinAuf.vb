@@ -76,7 +76,7 @@ Public Class cWinAuf
     End Sub
 
     Public Sub SetScreenCursor(ByVal TheShow As Boolean)
-        ShowCursor(CInt(IIf(TheShow, 1, 0)))
+        ShowCursor(If(TheShow, 1, 0))
     End Sub
 
 End Class
