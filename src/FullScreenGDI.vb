@@ -191,7 +191,9 @@ Public Class FullScreenGDI
     ''' Copies the back buffer unscaled to the form's top-left corner.
     ''' </summary>
     Public Sub DoShowBackBuffer()
-        cForms.CreateGraphics.DrawImage(mBackBuffer, 0, 0)
+        Using FormG As Graphics = cForms.CreateGraphics
+            FormG.DrawImage(mBackBuffer, 0, 0)
+        End Using
     End Sub
 
     ''' <summary>
@@ -244,7 +246,9 @@ Public Class FullScreenGDI
 
         ' The copy gives a 32-bit ARGB bitmap, so Graphics.FromImage works even for files stored
         ' in an indexed pixel format.
-        mBitMapBuffer(BufferNummer) = New Bitmap(Image.FromFile(DateiName))
+        Using Datei As Image = Image.FromFile(DateiName)
+            mBitMapBuffer(BufferNummer) = New Bitmap(Datei)
+        End Using
         If ColorKey Then mBitMapBuffer(BufferNummer).MakeTransparent(Color.Black)
         mBitMapBufferG(BufferNummer) = Graphics.FromImage(mBitMapBuffer(BufferNummer))
 

@@ -32,15 +32,17 @@ Public Class cFORM
 
         ' DEKLARIERTEN MODULPUFFER INITIALSIEREN
 
-        mBackBuffer = New Bitmap(mScreenBreite, mScreenHoehe, Me.CreateGraphics)
+        Dim FormG As Graphics = Me.CreateGraphics
+        mBackBuffer = New Bitmap(mScreenBreite, mScreenHoehe, FormG)
         mBackBufferG = Graphics.FromImage(mBackBuffer)
 
         ' The dual buffer is always twice the screen size in both directions. With 320x200
         ' that gives 640x400.
         mDualBreite = 2 * mScreenBreite
         mDualHoehe = 2 * mScreenHoehe
-        mDualBuffer = New Bitmap(mDualBreite, mDualHoehe, Me.CreateGraphics)
+        mDualBuffer = New Bitmap(mDualBreite, mDualHoehe, FormG)
         mDualBufferG = Graphics.FromImage(mDualBuffer)
+        FormG.Dispose()
 
         ' DAS FORM WIRD AUF EIGENE MODULE ÜBERTRAGEN
 

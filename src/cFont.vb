@@ -38,7 +38,9 @@ Public Class cFont
         Next Test3
         ' The file name is relative, so it is resolved against the current working directory. If
         ' the file is missing or unreadable, the constructor throws.
-        FontBuffer = New Bitmap(Image.FromFile("font16.bmp"))
+        Using Datei As Image = Image.FromFile("font16.bmp")
+            FontBuffer = New Bitmap(Datei)
+        End Using
         ' Black pixels become transparent, so only the glyph strokes cover what is already on the
         ' back buffer. A glyph drawn in black on the sheet would therefore not show.
         FontBuffer.MakeTransparent(Color.Black)
@@ -369,6 +371,8 @@ Public Class cFont
     ''' does not use the bitmap sheet, so any character can be drawn.
     ''' </summary>
     Public Sub TextAusgabeSystemFont(ByVal X As Integer, ByVal Y As Integer, ByVal TheText As String, ByVal TheColor As Color)
-        mFullScreenGDI.mBackBufferG.DrawString(TheText, FontsBuffer, New SolidBrush(TheColor), X, Y)
+        Using Pinsel As New SolidBrush(TheColor)
+            mFullScreenGDI.mBackBufferG.DrawString(TheText, FontsBuffer, Pinsel, X, Y)
+        End Using
     End Sub
 End Class
