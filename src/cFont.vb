@@ -25,17 +25,17 @@ Public Class cFont
     ''' </summary>
     Private Sub InitFont()
         FontBreite = 16 : FontHöhe = 16
-        Dim Test1 As Integer, Test3 As Integer, YTest As Integer = 0, XTest As Integer
-        Dim ITest As Byte = 0
-        For Test3 = 1 To 2
-            XTest = 0
-            For Test1 = 1 To 20
-                XFontHohl(ITest) = XTest
-                YFontHohl(ITest) = YTest
-                XTest += FontBreite : ITest += CByte(1)
-            Next Test1
-            YTest += FontHöhe
-        Next Test3
+        Dim Spalte As Integer, Zeile As Integer, YPos As Integer = 0, XPos As Integer
+        Dim Index As Integer = 0
+        For Zeile = 1 To 2
+            XPos = 0
+            For Spalte = 1 To 20
+                XFontHohl(Index) = XPos
+                YFontHohl(Index) = YPos
+                XPos += FontBreite : Index += 1
+            Next Spalte
+            YPos += FontHöhe
+        Next Zeile
         ' The file name is relative, so it is resolved against the current working directory. If
         ' the file is missing or unreadable, the constructor throws.
         Using Datei As Image = Image.FromFile("font16.bmp")
@@ -312,19 +312,17 @@ Public Class cFont
     Public Sub TextAusgabe(ByVal X As Integer, ByVal Y As Integer, ByVal Text As String, ByVal Center As Boolean)
         ' The length is held as a Short, so text longer than 32767 characters makes CShort throw.
         ' Len of Nothing is 0, so Nothing draws nothing.
-        Dim aktBuchstabe As Char, Test5 As Short, Laenge As Short = CShort(Len(Text)), XCenter As Integer
+        Dim aktBuchstabe As Char, Stelle As Short, Laenge As Short = CShort(Len(Text))
 
-        ' Centring ignores the X argument and uses 16 pixels per character. For example, a screen
-        ' width of 640 and 10 characters gives 320 - 80 = 240. CInt rounds a half-pixel result,
-        ' from an odd screen width, to the nearest even value.
-        If Center = True Then XCenter = CInt(mFullScreenGDI.mScreenBreite / 2 - Laenge * 16 / 2) Else XCenter = X
-        X = XCenter
-        For Test5 = 1 To Laenge
-            aktBuchstabe = CChar(Mid(Text, Test5, 1))
-            ' The step of 16 must match FontBreite and the cell width of the sheet, or the glyphs
-            ' will overlap or spread apart.
-            ZeichenAusgabe(X, Y, aktBuchstabe) : X += 16
-        Next Test5
+        ' Centring ignores the X argument and uses FontBreite (16) pixels per character. For
+        ' example, a screen width of 640 and 10 characters gives 320 - 80 = 240. CInt rounds a
+        ' half-pixel result, from an odd screen width, to the nearest even value.
+        If Center Then X = CInt(mFullScreenGDI.mScreenBreite / 2 - Laenge * FontBreite / 2)
+        For Stelle = 1 To Laenge
+            aktBuchstabe = CChar(Mid(Text, Stelle, 1))
+            ' Each glyph is one sheet cell wide, so the glyphs neither overlap nor spread apart.
+            ZeichenAusgabe(X, Y, aktBuchstabe) : X += FontBreite
+        Next Stelle
     End Sub
 
     ''' <summary>
@@ -333,17 +331,14 @@ Public Class cFont
     ''' ever appended.
     ''' </summary>
     Public Function TextEingabe(ByVal Asci As Short, ByVal X As Integer, ByVal Y As Integer, ByVal Center As Boolean, ByVal MaxiMal As Byte, ByVal FontBackup As String) As String
-        Dim Ergebnis As String
-
         ' Characters are appended only while the length is below MaxiMal, so a MaxiMal of 0
         ' accepts nothing. Characters the sheet has no glyph for are still stored, and they show
         ' as gaps.
         If (Len(FontBackup) < MaxiMal) AndAlso (Asci <> 0 AndAlso Asci <> 8) Then FontBackup += Chr(Asci)
         ' Backspace on an empty buffer leaves it empty instead of failing.
         If (Asci = 8 AndAlso Len(FontBackup) > 0) Then
-            Ergebnis = Microsoft.VisualBasic.Left(FontBackup, Len(FontBackup) - 1) : FontBackup = Ergebnis
+            FontBackup = Microsoft.VisualBasic.Left(FontBackup, Len(FontBackup) - 1)
         End If
-        Asci = 0
         ' The current text is redrawn on every call, including calls with no key. The field then
         ' stays visible as long as the caller keeps calling.
         TextAusgabe(X, Y, FontBackup, Center)
