@@ -94,7 +94,7 @@ Public Class FullScreenGDI
     ''' Returns True once closing of the form has started. Load sets it back to False.
     ''' </summary>
     Public Function GetIsClose() As Boolean
-        GetIsClose = mScreenIsOpen
+        GetIsClose = mScreenIsClosed
 
     End Function
 

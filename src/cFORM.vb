@@ -26,7 +26,7 @@ Public Class cFORM
 
         Me.Top = 0
         Me.Left = 0
-        mScreenIsOpen = False
+        mScreenIsClosed = False
         mScreenBreite = 320
         mScreenHoehe = 200
 
@@ -58,7 +58,7 @@ Public Class cFORM
     ''' </summary>
     Private Sub cFORM_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' DEKLARIERT DAS WENN DER Vollbildmodus schließt diese latte auch eine wirkung zeigt
-        mScreenIsOpen = True
+        mScreenIsClosed = True
     End Sub
 
     Private Sub cFORM_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
@@ -80,7 +80,7 @@ Public Class cFORM
         mBackBufferG = Nothing
         mBackBuffer.Dispose()
         mBackBuffer = Nothing
-        mScreenIsOpen = True
+        mScreenIsClosed = True
     End Sub
 
 #End Region

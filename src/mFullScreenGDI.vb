@@ -5,7 +5,7 @@ Module mFullScreenGDI
     Public mDualBreite As Integer
     Public mDualHoehe As Integer
 
-    Public mScreenIsOpen As Boolean
+    Public mScreenIsClosed As Boolean
 
     Public mBackBuffer As Bitmap
     Public mBackBufferG As Graphics
