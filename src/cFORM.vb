@@ -48,7 +48,7 @@ Public Class cFORM
 
         MYFULLSCREEN.SetScreenTop(Me.Handle, True)
         ' The window handle exists during Load, so it can be passed on here.
-        MYFULLSCREEN.SetScreenMode(320, 200)
+        MYFULLSCREEN.SetScreenMode(mScreenBreite, mScreenHoehe)
         MYFULLSCREEN.SetScreenCursor(False)
 
     End Sub
@@ -96,7 +96,6 @@ Public Class cFORM
 
     Private Sub cFORM_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         ' Only the last character is kept. Earlier characters that were not yet read are lost.
-        KeyAsciCode = Chr(0)
         KeyAsciCode = e.KeyChar
     End Sub
 
