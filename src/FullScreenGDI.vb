@@ -17,7 +17,7 @@ Public Class FullScreenGDI
     '    cWinAuf > Beinhaltet alle WINAPI Funktionen, Konstanten und Stuktur die für den Vollbildmodus nötig sind 
     '    cInterface > Beinhaltet nur Grundfunktionen
     '    cPalette > Beinhaltet die Farbvektoren für den Vollbildmodus 
-    '    cFont,cSimpleSound,FastVGSAnimation sind 3 generierte Library Klassen die zu nutzung kommen 
+    '    cFont,cSimpleSound,FastVGAAnimation sind 3 generierte Library Klassen die zu nutzung kommen 
     ' 
     ' VERWENDUNGSHINWEISE FESTGELEGTE MODULARISIERUNGUNG
     ' cInterface > Enthält nur Kontrolle für die Form (MyFormRemoveFocus) und Initialisierungsfunktionen 
@@ -29,7 +29,7 @@ Public Class FullScreenGDI
     ' cPalette   > Kontrolliert den Farbvector um ihn besser in Prozeduren zu nutzen als globale Variablen 
     ' cFont      > Kontrolliert nur die Fontfunktionen
     ' cSimpleSound > Beinhaltet die MCI Schnittstelle 
-    ' FastVGSAnimation > Interne Animationssteuereung 
+    ' FastVGAAnimation > Interne Animationssteuereung 
     ' Version 2.6
     ' NEUE MASKENFUNKTIONEN EINGEFÜGT
     '
@@ -549,27 +549,25 @@ Public Class FullScreenGDI
     ''' </summary>
     Public Sub CopyBlockBitMap(ByVal S As Bitmap, ByVal VonX As Integer, ByVal VonY As Integer, ByVal D As Bitmap, ByVal ZuX As Integer, ByVal ZuY As Integer, ByVal B As Integer, ByVal H As Integer)
 
-        Dim tmd As System.Drawing.Graphics
+        Dim ZielG As System.Drawing.Graphics
         Dim myRect As Rectangle
 
-        tmd = System.Drawing.Graphics.FromImage(d)
+        ZielG = System.Drawing.Graphics.FromImage(D)
 
         ' WERTE ZUWEISEN
-        myRect.X = vonx
-        myRect.Y = vony
-        myRect.Width = b
-        myRect.Height = h
+        myRect.X = VonX
+        myRect.Y = VonY
+        myRect.Width = B
+        myRect.Height = H
 
         ' ZEICHNEN
-        tmd.DrawImage(s, zux, zuy, myrect, GraphicsUnit.Pixel)
+        ZielG.DrawImage(S, ZuX, ZuY, myRect, GraphicsUnit.Pixel)
 
         ' OBJEKT LEEREN
 
-        Dim myVar
-        myVar = Nothing
-        myRect = myVar
-        tmd.Dispose()
-        tmd = Nothing
+        myRect = Nothing
+        ZielG.Dispose()
+        ZielG = Nothing
 
     End Sub
     ''' <summary>
@@ -578,11 +576,11 @@ Public Class FullScreenGDI
     ''' </summary>
     Public Sub CopyBlockSBitMap(ByVal S As Bitmap, ByVal VonX As Integer, ByVal VonY As Integer, ByVal VonB As Integer, ByVal VonH As Integer, ByVal D As Bitmap, ByVal ZuX As Integer, ByVal ZuY As Integer, ByVal ZuB As Integer, ByVal ZuH As Integer)
 
-        Dim tmd As System.Drawing.Graphics
+        Dim ZielG As System.Drawing.Graphics
         Dim myRect As Rectangle
         Dim myRect2 As Rectangle
 
-        tmd = System.Drawing.Graphics.FromImage(d)
+        ZielG = System.Drawing.Graphics.FromImage(D)
 
         ' WERTE ZUWEISEN
         myRect2.X = VonX
@@ -595,15 +593,13 @@ Public Class FullScreenGDI
         myRect.Height = ZuH
 
         ' ZEICHNEN
-        tmd.DrawImage(s, myrect, myRect2, GraphicsUnit.Pixel)
+        ZielG.DrawImage(S, myRect, myRect2, GraphicsUnit.Pixel)
 
         ' OBJEKT LEEREN
 
-        Dim myVar
-        myVar = Nothing
-        myRect2 = myVar
-        tmd.Dispose()
-        tmd = Nothing
+        myRect2 = Nothing
+        ZielG.Dispose()
+        ZielG = Nothing
 
     End Sub
 
