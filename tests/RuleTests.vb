@@ -1,5 +1,5 @@
 ''' <summary>
-''' The rules that the jobs rest on.
+''' The rules that the features rest on.
 ''' </summary>
 Public Class RuleTests
     Inherits Spiel

@@ -1,9 +1,9 @@
 Imports System.IO
 
 ''' <summary>
-''' One test for each job of the library, used the way a game uses it.
+''' One test for each feature of the library, used the way a game uses it.
 ''' </summary>
-Public Class JobTests
+Public Class FeatureTests
     Inherits Spiel
 
     <Fact> Sub StartShowsTheDialogAndReadiesPaletteAndFont()
