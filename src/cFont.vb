@@ -57,7 +57,7 @@ Public Class cFont
         Dim Char1 As Char, TheRectangleAngle As Rectangle
 
         ' Lower-casing first means upper- and lower-case letters share one glyph.
-        Char1 = CChar(StrConv(CStr(C), vbLowerCase))
+        Char1 = CChar(StrConv(C, vbLowerCase))
         ' The glyph order on the sheet is a to z (0 to 25), then 1 to 9 (26 to 34), then 0 (35),
         ' then '.', space, '|' and '@' (36 to 39). Any other character draws nothing. TextAusgabe
         ' still advances past it, so it leaves a gap.
